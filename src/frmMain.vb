@@ -127,6 +127,18 @@ Public Class frmMain
             ShowX -= 1
         End If
         CurColor = MyBitmap.GetPixel(ShowX, ShowY)
+        If Pixel = 0 And Mode <> Mode24Bit Then
+            ' The first picture is all white. Look for a pixel that is not, so that no borrow
+            ' runs through every white pixel.
+            Dim Check As Integer = 0
+            While Check < MyBitmap.Width * MyBitmap.Height AndAlso MyBitmap.GetPixel(Check Mod MyBitmap.Width, Check \ MyBitmap.Width).ToArgb() = Color.White.ToArgb()
+                Check += 1
+            End While
+            If Check = MyBitmap.Width * MyBitmap.Height Then
+                MsgBox("It's the first one.")
+                Return
+            End If
+        End If
         Select Case Mode
             Case ModeMono
                 If CurColor.ToArgb() = Color.Black.ToArgb() Then

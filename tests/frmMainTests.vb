@@ -100,6 +100,9 @@ Public Class frmMainTests
         Assert.True(AllWhite(Frm.MyBitmap))
 
         Frm.Mode = frmMain.ModeMono
+        Assert.Equal("It's the first one.", PrevMessage())
+        Assert.True(AllWhite(Frm.MyBitmap))
+
         ' A white digit borrows from the next pixel.
         Frm.MyBitmap.SetPixel(1, 0, Color.Black)
         Assert.Null(PrevMessage())
