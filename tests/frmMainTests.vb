@@ -32,13 +32,14 @@ Public Class frmMainTests
         Return Tmr
     End Function
 
-    ' Presses < Prev and returns the text of the message box it shows, or Nothing.
+    ' Presses < Prev and returns the text of the message box it shows, or Nothing. Mono's message
+    ' box keeps its text in msgbox_text.
     Private Function PrevMessage() As String
         Dim Message As String = Nothing
         Using Answer(Sub(Dlg)
-                   Message = Dlg.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Dlg)
-                   Dlg.Close()
-               End Sub)
+                         Message = Dlg.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Dlg)
+                         Dlg.Close()
+                     End Sub)
             Frm.bttnPrev.PerformClick()
         End Using
         Return Message
@@ -46,13 +47,13 @@ Public Class frmMainTests
 
     Private Sub AnswerNew(ByVal Width As String, ByVal Height As String, ByVal Depth As Func(Of frmNew, RadioButton))
         Using Answer(Sub(Dlg)
-                   Dim NewDlg As frmNew = Dlg
-                   NewDlg.txtWidth.Text = Width
-                   NewDlg.txtHeight.Text = Height
-                   Depth(NewDlg).Checked = True
-                   NewDlg.bttnOK.PerformClick()
-                   If NewDlg.DialogResult <> DialogResult.OK Then NewDlg.bttnCancel.PerformClick()
-               End Sub)
+                         Dim NewDlg As frmNew = Dlg
+                         NewDlg.txtWidth.Text = Width
+                         NewDlg.txtHeight.Text = Height
+                         Depth(NewDlg).Checked = True
+                         NewDlg.bttnOK.PerformClick()
+                         If NewDlg.DialogResult <> DialogResult.OK Then NewDlg.bttnCancel.PerformClick()
+                     End Sub)
             Frm.bttnNew.PerformClick()
         End Using
     End Sub
@@ -158,9 +159,9 @@ Public Class frmMainTests
             Dim Path As String = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString() & "." & Kind.ToString().ToLower())
             Frm.svd.FilterIndex = If(Kind Is Imaging.ImageFormat.Bmp, 1, 2)
             Using Answer(Sub(Dlg)
-                       Dlg.Controls.OfType(Of ComboBox)().Single(Function(Box) Box.DropDownStyle = ComboBoxStyle.DropDown).Text = Path
-                       Dlg.Controls.OfType(Of Button)().Single(Function(Bttn) Bttn.Text = "Save").PerformClick()
-                   End Sub)
+                             Dlg.Controls.OfType(Of ComboBox)().Single(Function(Box) Box.DropDownStyle = ComboBoxStyle.DropDown).Text = Path
+                             Dlg.Controls.OfType(Of Button)().Single(Function(Bttn) Bttn.Text = "Save").PerformClick()
+                         End Sub)
                 Frm.bttnExp.PerformClick()
             End Using
             Using Saved As New Bitmap(Path)
