@@ -155,8 +155,11 @@ Public Class frmMainTests
     <Fact>
     Public Sub ExportWritesBmpOrPng()
         Frm.bttnRandom.PerformClick()
+        ' The dialog opens in an empty folder: Mono's dialog reads the pictures in the folder it
+        ' shows on a thread of its own, and Save can deadlock with that thread.
+        Frm.svd.InitialDirectory = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString())).FullName
         For Each Kind As Imaging.ImageFormat In {Imaging.ImageFormat.Bmp, Imaging.ImageFormat.Png}
-            Dim Path As String = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString() & "." & Kind.ToString().ToLower())
+            Dim Path As String = IO.Path.Combine(Frm.svd.InitialDirectory, "picture." & Kind.ToString().ToLower())
             Frm.svd.FilterIndex = If(Kind Is Imaging.ImageFormat.Bmp, 1, 2)
             Using Answer(Sub(Dlg)
                              Dlg.Controls.OfType(Of ComboBox)().Single(Function(Box) Box.DropDownStyle = ComboBoxStyle.DropDown).Text = Path
@@ -175,5 +178,6 @@ Public Class frmMainTests
             End Using
             IO.File.Delete(Path)
         Next
+        IO.Directory.Delete(Frm.svd.InitialDirectory)
     End Sub
 End Class
