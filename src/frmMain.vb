@@ -27,7 +27,8 @@ Public Class frmMain
         Dim ImgGraph As Graphics = Graphics.FromImage(MyBitmap)
         ' White is the starting value of every pixel in every mode, so an all-white bitmap is the
         ' first picture of the count.
-        ImgGraph.FillRectangle(New SolidBrush(Color.White), 0, 0, MyBitmap.Width, MyBitmap.Height)
+        ImgGraph.FillRectangle(Brushes.White, 0, 0, MyBitmap.Width, MyBitmap.Height)
+        ImgGraph.Dispose()
         pcbMain.Image = MyBitmap
     End Sub
 
@@ -48,8 +49,8 @@ Public Class frmMain
         Dim ShowY As Integer
         Dim CurColor As Color
         ShowY = (Pixel \ MyBitmap.Width)
-        ' Pixel may equal Width * Height, one past the end, and both clamps pull it back to the
-        ' last pixel. With 800 x 600 and Pixel 480000, ShowY becomes 599 and ShowX becomes 799.
+        ' Both clamps pull a Pixel of Width * Height, one past the end, back to the last pixel.
+        ' With 800 x 600 and Pixel 480000, ShowY becomes 599 and ShowX becomes 799.
         If ShowY = MyBitmap.Height Then
             ShowY -= 1
         End If
@@ -58,6 +59,11 @@ Public Class frmMain
             ShowX -= 1
         End If
         CurColor = MyBitmap.GetPixel(ShowX, ShowY)
+        If Pixel = 0 AndAlso AllPixels(Color.Black) Then
+            ' The last picture is all black in every mode, so no carry runs past the last pixel.
+            MsgBox("It's the last one.")
+            Return
+        End If
         Select Case Mode
             Case ModeMono
                 If CurColor.ToArgb() = Color.White.ToArgb() Then
@@ -127,17 +133,10 @@ Public Class frmMain
             ShowX -= 1
         End If
         CurColor = MyBitmap.GetPixel(ShowX, ShowY)
-        If Pixel = 0 And Mode <> Mode24Bit Then
-            ' The first picture is all white. Look for a pixel that is not, so that no borrow
-            ' runs through every white pixel.
-            Dim Check As Integer = 0
-            While Check < MyBitmap.Width * MyBitmap.Height AndAlso MyBitmap.GetPixel(Check Mod MyBitmap.Width, Check \ MyBitmap.Width).ToArgb() = Color.White.ToArgb()
-                Check += 1
-            End While
-            If Check = MyBitmap.Width * MyBitmap.Height Then
-                MsgBox("It's the first one.")
-                Return
-            End If
+        If Pixel = 0 AndAlso AllPixels(Color.White) Then
+            ' The first picture is all white in every mode, so no borrow runs past the last pixel.
+            MsgBox("It's the first one.")
+            Return
         End If
         Select Case Mode
             Case ModeMono
@@ -163,23 +162,6 @@ Public Class frmMain
                     End If
                 End If
             Case Mode24Bit
-                While CurColor.ToArgb() = Color.White.ToArgb()
-                    If Pixel = 0 Then
-                        MsgBox("It's the first one.")
-                        Return
-                    Else
-                        Pixel += 1
-                        ShowY = (Pixel \ MyBitmap.Width)
-                        If ShowY = MyBitmap.Height Then
-                            ShowY -= 1
-                        End If
-                        ShowX = Pixel - ShowY * MyBitmap.Width
-                        If ShowX = MyBitmap.Width Then
-                            ShowX -= 1
-                        End If
-                        CurColor = MyBitmap.GetPixel(ShowX, ShowY)
-                    End If
-                End While
                 If CurColor.R < 255 Then
                     MyBitmap.SetPixel(ShowX, ShowY, Color.FromArgb(CurColor.R + 1, CurColor.G, CurColor.B))
                 Else
@@ -191,7 +173,7 @@ Public Class frmMain
                         If CurColor.B < 255 Then
                             MyBitmap.SetPixel(ShowX, ShowY, Color.FromArgb(0, 0, CurColor.B + 1))
                         Else
-                            If Pixel = 0 Then
+                            If Pixel = (MyBitmap.Height * MyBitmap.Width) Then
                                 MsgBox("It's the first one.")
                                 Return
                             Else
@@ -204,6 +186,15 @@ Public Class frmMain
         End Select
         pcbMain.Refresh()
     End Sub
+
+    ' Whether every pixel is Col.
+    Private Function AllPixels(ByVal Col As Color) As Boolean
+        Dim Check As Integer = 0
+        While Check < MyBitmap.Width * MyBitmap.Height AndAlso MyBitmap.GetPixel(Check Mod MyBitmap.Width, Check \ MyBitmap.Width).ToArgb() = Col.ToArgb()
+            Check += 1
+        End While
+        Return Check = MyBitmap.Width * MyBitmap.Height
+    End Function
 
     Private Sub bttnRandom_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bttnRandom.Click
         Dim i As Integer
@@ -258,6 +249,7 @@ Public Class frmMain
 
     Private Sub bttnNew_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bttnNew.Click
         Dim newscr As New frmNew
+        Dim OldBitmap As Bitmap = MyBitmap
         If newscr.ShowDialog = Windows.Forms.DialogResult.OK Then
             MyBitmap = New Bitmap(CInt(newscr.txtWidth.Text), CInt(newscr.txtHeight.Text), PixelFormat.Format24bppRgb)
             If newscr.rbMono.Checked Then Mode = ModeMono
@@ -269,8 +261,10 @@ Public Class frmMain
         ' This also runs when the dialog is cancelled, so Cancel clears the current picture back
         ' to white in the current size and mode.
         Dim ImgGraph As Graphics = Graphics.FromImage(MyBitmap)
-        ImgGraph.FillRectangle(New SolidBrush(Color.White), 0, 0, MyBitmap.Width, MyBitmap.Height)
+        ImgGraph.FillRectangle(Brushes.White, 0, 0, MyBitmap.Width, MyBitmap.Height)
+        ImgGraph.Dispose()
         pcbMain.Image = MyBitmap
+        If OldBitmap IsNot MyBitmap Then OldBitmap.Dispose()
     End Sub
 
     Private Sub bttnExp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bttnExp.Click

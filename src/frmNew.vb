@@ -9,7 +9,7 @@ Partial Public Class frmNew
         'Width
         If Not IsNumeric(txtWidth.Text) Then
             DialogResult = DialogResult.None
-        ElseIf txtWidth.Text < 4 Or txtWidth.Text > 800 Then
+        ElseIf txtWidth.Text < 8 Or txtWidth.Text > 800 Then
             DialogResult = DialogResult.None
         ElseIf Int(txtWidth.Text) <> txtWidth.Text Then
             ' Int drops the fraction, so 12.5 fails this comparison.
@@ -19,7 +19,7 @@ Partial Public Class frmNew
         'Height
         If Not IsNumeric(txtHeight.Text) Then
             DialogResult = DialogResult.None
-        ElseIf txtHeight.Text < 4 Or txtHeight.Text > 600 Then
+        ElseIf txtHeight.Text < 8 Or txtHeight.Text > 600 Then
             DialogResult = DialogResult.None
         ElseIf Int(txtHeight.Text) <> txtHeight.Text Then
             DialogResult = DialogResult.None

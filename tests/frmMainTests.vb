@@ -32,15 +32,15 @@ Public Class frmMainTests
         Return Tmr
     End Function
 
-    ' Presses < Prev and returns the text of the message box it shows, or Nothing. Mono's message
+    ' Presses Bttn and returns the text of the message box it shows, or Nothing. Mono's message
     ' box keeps its text in msgbox_text.
-    Private Function PrevMessage() As String
+    Private Function MessageAfter(ByVal Bttn As Button) As String
         Dim Message As String = Nothing
         Using Answer(Sub(Dlg)
                          Message = Dlg.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Dlg)
                          Dlg.Close()
                      End Sub)
-            Frm.bttnPrev.PerformClick()
+            Bttn.PerformClick()
         End Using
         Return Message
     End Function
@@ -88,25 +88,39 @@ Public Class frmMainTests
         Frm.Mode = frmMain.ModeMono
         Frm.bttnNext.PerformClick()
         Assert.Equal(Color.Black.ToArgb(), Frm.MyBitmap.GetPixel(0, 0).ToArgb())
+
+        ' The last picture is all black, and Next leaves it as it is.
+        AnswerNew("8", "8", Function(Dlg) Dlg.rbMono)
+        Graphics.FromImage(Frm.MyBitmap).Clear(Color.Black)
+        Assert.Equal("It's the last one.", MessageAfter(Frm.bttnNext))
+        Assert.Equal(Color.Black.ToArgb(), Frm.MyBitmap.GetPixel(0, 0).ToArgb())
+        Assert.Equal(Color.Black.ToArgb(), Frm.MyBitmap.GetPixel(7, 7).ToArgb())
     End Sub
 
     <Fact>
     Public Sub PrevStepsBackAndStopsAtTheFirstPicture()
         Frm.MyBitmap.SetPixel(0, 0, Color.FromArgb(255, 4, 9))
-        Assert.Null(PrevMessage())
+        Assert.Null(MessageAfter(Frm.bttnPrev))
         Assert.Equal(Color.FromArgb(0, 5, 9).ToArgb(), Frm.MyBitmap.GetPixel(0, 0).ToArgb())
 
+        ' A white digit borrows from the next pixel, the inverse of Next's carry.
         Frm.MyBitmap.SetPixel(0, 0, Color.White)
-        Assert.Equal("It's the first one.", PrevMessage())
+        Frm.MyBitmap.SetPixel(1, 0, Color.FromArgb(254, 255, 255))
+        Assert.Null(MessageAfter(Frm.bttnPrev))
+        Assert.Equal(Color.Black.ToArgb(), Frm.MyBitmap.GetPixel(0, 0).ToArgb())
+        Assert.Equal(Color.White.ToArgb(), Frm.MyBitmap.GetPixel(1, 0).ToArgb())
+
+        Frm.MyBitmap.SetPixel(0, 0, Color.White)
+        Assert.Equal("It's the first one.", MessageAfter(Frm.bttnPrev))
         Assert.True(AllWhite(Frm.MyBitmap))
 
         Frm.Mode = frmMain.ModeMono
-        Assert.Equal("It's the first one.", PrevMessage())
+        Assert.Equal("It's the first one.", MessageAfter(Frm.bttnPrev))
         Assert.True(AllWhite(Frm.MyBitmap))
 
         ' A white digit borrows from the next pixel.
         Frm.MyBitmap.SetPixel(1, 0, Color.Black)
-        Assert.Null(PrevMessage())
+        Assert.Null(MessageAfter(Frm.bttnPrev))
         Assert.Equal(Color.Black.ToArgb(), Frm.MyBitmap.GetPixel(0, 0).ToArgb())
         Assert.Equal(Color.White.ToArgb(), Frm.MyBitmap.GetPixel(1, 0).ToArgb())
     End Sub
