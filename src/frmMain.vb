@@ -205,9 +205,8 @@ Public Class frmMain
         If MyBitmap.Height > 100 Then PBar.Visible = True
         Select Case Mode
             Case ModeMono
-                ' j is still 0 here, so Maximum equals Height, and PBar.Value = i stays at most
-                ' Height - 1.
-                PBar.Maximum = MyBitmap.Height - j
+                ' PBar.Value = i stays at most Height - 1, below Maximum.
+                PBar.Maximum = MyBitmap.Height
                 For i = 0 To MyBitmap.Height - 1
                     For j = 0 To MyBitmap.Width - 1
                         ' Rnd is below 1, so this gives 0 or 1. The same form with 256 below gives
@@ -224,7 +223,7 @@ Public Class frmMain
                 pcbMain.Refresh()
                 PBar.Visible = False
             Case ModeGrayscale
-                PBar.Maximum = MyBitmap.Height - j
+                PBar.Maximum = MyBitmap.Height
                 For i = 0 To MyBitmap.Height - 1
                     For j = 0 To MyBitmap.Width - 1
                         Col = Int(Rnd() * 256)
@@ -235,7 +234,7 @@ Public Class frmMain
                 pcbMain.Refresh()
                 PBar.Visible = False
             Case Mode24Bit
-                PBar.Maximum = MyBitmap.Height - j
+                PBar.Maximum = MyBitmap.Height
                 For i = 0 To MyBitmap.Height - 1
                     For j = 0 To MyBitmap.Width - 1
                         MyBitmap.SetPixel(j, i, Color.FromArgb(Int(Rnd() * 256), Int(Rnd() * 256), Int(Rnd() * 256)))
